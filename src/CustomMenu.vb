@@ -93,11 +93,11 @@ Public Class CustomMenu
 
         ' Only MenuItem objects are wired to this handler, so the cast holds for every caller set
         ' up in this class.
-        Dim menuItem1 As System.Windows.Forms.MenuItem = CType(sender, System.Windows.Forms.MenuItem)
+        Dim clickedItem As System.Windows.Forms.MenuItem = CType(sender, System.Windows.Forms.MenuItem)
 
         ' Dispatch matches the exact caption, including the mnemonic and any trailing "...", so a
         ' caption edited in SetInitialMenuItem must be edited here too, or its event stops firing.
-        Select Case menuItem1.Text
+        Select Case clickedItem.Text
 
             Case "ファイル(&F)"
                 RaiseEvent File_Click(sender, e)
