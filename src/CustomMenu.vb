@@ -40,13 +40,11 @@ Public Class CustomMenu
             fileMenuSubItem.Shortcut = System.Windows.Forms.Shortcut.CtrlO
 
             ' Close, Save As, Quit and Delete have no keyboard shortcut.
-            fileMenuSubItem = TopFileMenu.MenuItems.Add("閉じる(&C)", _
+            TopFileMenu.MenuItems.Add("閉じる(&C)", _
                               New System.EventHandler(AddressOf Menu_Click))
 
             ' Separators get no click handler, so they never reach Menu_Click.
-            fileMenuSubItem = New System.Windows.Forms.MenuItem("-")
-
-            TopFileMenu.MenuItems.Add(fileMenuSubItem)
+            TopFileMenu.MenuItems.Add("-")
 
             fileMenuSubItem = TopFileMenu.MenuItems.Add("上書き保存(&S)...", _
                          New System.EventHandler(AddressOf Menu_Click))
@@ -55,9 +53,7 @@ Public Class CustomMenu
             TopFileMenu.MenuItems.Add("名前を付けて保存(&A)...", _
                               New System.EventHandler(AddressOf Menu_Click))
 
-            fileMenuSubItem = New System.Windows.Forms.MenuItem("-")
-
-            TopFileMenu.MenuItems.Add(fileMenuSubItem)
+            TopFileMenu.MenuItems.Add("-")
 
             TopFileMenu.MenuItems.Add("終了(&X)", _
                                        New System.EventHandler(AddressOf Menu_Click))
@@ -80,9 +76,7 @@ Public Class CustomMenu
             editMenuSubItem.Shortcut = System.Windows.Forms.Shortcut.CtrlV
 
 
-            editMenuSubItem = New System.Windows.Forms.MenuItem("-")
-
-            TopEditMenu.MenuItems.Add(editMenuSubItem)
+            TopEditMenu.MenuItems.Add("-")
 
             TopEditMenu.MenuItems.Add("削除(&D)", _
                                         New System.EventHandler(AddressOf Menu_Click))
